@@ -1,0 +1,186 @@
+Partial Friend Module modBeregninger
+
+    ''' <summary>
+    ''' Beregner IBAN ut fra et nasjonalt kontonummer (BBAN) og en landskode.
+    ''' Returnerer 0 hvis lengden ikke stemmer for landet, eller hvis kontonummeret ikke kan regnes om til tall.
+    ''' </summary>
+    ''' <param name="BBAN">Nasjonalt kontonummer, mellomrom fjernes.</param>
+    ''' <param name="LandKode_2Tegn">Landskoden med 2 tegn, f.eks. NO.</param>
+    ''' <returns>Hele IBAN som tekst, eller 0.</returns>
+    Public Function SjekkIBAN_BeregneIBAN(ByVal BBAN As String,
+ByVal LandKode_2Tegn As String
+) As Object
+        Dim nMod97 As Integer
+        Dim lBBAN As Integer = 0
+        Dim BBANCheck As String
+        Dim Resultat As String
+
+        ' Fjerne mellomrom
+        BBAN = BBAN.Replace(" ", "")
+        ' The country code is compared in upper case, so "no" and "NO" give the same length.
+        Select Case (LandKode_2Tegn.ToUpper())
+            Case "AD" : lBBAN = 24
+            Case "AE" : lBBAN = 23
+            Case "AL" : lBBAN = 28
+            Case "AO" : lBBAN = 25
+            Case "AT" : lBBAN = 20
+            Case "AZ" : lBBAN = 28
+            Case "BA" : lBBAN = 20
+            Case "BE" : lBBAN = 16
+            Case "BF" : lBBAN = 27
+            Case "BG" : lBBAN = 22
+            Case "BH" : lBBAN = 22
+            Case "BI" : lBBAN = 16
+            Case "BJ" : lBBAN = 28
+            Case "BR" : lBBAN = 29
+            Case "CH" : lBBAN = 21
+            Case "CI" : lBBAN = 28
+            Case "CM" : lBBAN = 27
+            Case "CR" : lBBAN = 21
+            Case "CV" : lBBAN = 25
+            Case "CY" : lBBAN = 28
+            Case "CZ" : lBBAN = 24
+            Case "DE" : lBBAN = 22
+            Case "DK" : lBBAN = 18
+            Case "DO" : lBBAN = 28
+            Case "DZ" : lBBAN = 24
+            Case "EE" : lBBAN = 20
+            Case "ES" : lBBAN = 24
+            Case "FI" : lBBAN = 18
+            Case "FO" : lBBAN = 18
+            Case "FR" : lBBAN = 27
+            Case "GB" : lBBAN = 22
+            Case "GE" : lBBAN = 22
+            Case "GI" : lBBAN = 23
+            Case "GL" : lBBAN = 18
+            Case "GR" : lBBAN = 27
+            Case "GT" : lBBAN = 28
+            Case "HR" : lBBAN = 21
+            Case "HU" : lBBAN = 28
+            Case "IE" : lBBAN = 22
+            Case "IL" : lBBAN = 23
+            Case "IR" : lBBAN = 26
+            Case "IS" : lBBAN = 26
+            Case "IT" : lBBAN = 27
+            Case "JO" : lBBAN = 30
+            Case "KW" : lBBAN = 30
+            Case "KZ" : lBBAN = 20
+            Case "LB" : lBBAN = 28
+            Case "LI" : lBBAN = 21
+            Case "LT" : lBBAN = 20
+            Case "LU" : lBBAN = 20
+            Case "LV" : lBBAN = 21
+            Case "MC" : lBBAN = 27
+            Case "MD" : lBBAN = 24
+            Case "ME" : lBBAN = 22
+            Case "MG" : lBBAN = 27
+            Case "MK" : lBBAN = 19
+            Case "ML" : lBBAN = 28
+            Case "MR" : lBBAN = 27
+            Case "MT" : lBBAN = 31
+            Case "MU" : lBBAN = 30
+            Case "MZ" : lBBAN = 25
+            Case "NL" : lBBAN = 18
+            Case "NO" : lBBAN = 15
+            Case "PK" : lBBAN = 24
+            Case "PL" : lBBAN = 28
+            Case "PS" : lBBAN = 29
+            Case "PT" : lBBAN = 25
+            Case "QA" : lBBAN = 29
+            Case "RO" : lBBAN = 24
+            Case "RS" : lBBAN = 22
+            Case "SA" : lBBAN = 24
+            Case "SE" : lBBAN = 24
+            Case "SI" : lBBAN = 19
+            Case "SK" : lBBAN = 24
+            Case "SM" : lBBAN = 27
+            Case "SN" : lBBAN = 28
+            Case "TL" : lBBAN = 23
+            Case "TN" : lBBAN = 24
+            Case "TR" : lBBAN = 26
+            Case "UA" : lBBAN = 28
+            Case "VG" : lBBAN = 24
+            Case "XK" : lBBAN = 20
+
+        End Select
+        ' lBBAN is the full IBAN length, which is the BBAN plus 2 letters of country code and 2
+        ' check digits. For example, NO expects 15, so an 11-character BBAN. An unlisted country
+        ' code leaves lBBAN at 0 and is rejected.
+        If (lBBAN = 0) Or ((BBAN.Length + 4) <> lBBAN) Then
+            ' The failure value is the Integer 0, not a string, so callers of this Object function
+            ' get two different types back.
+            Return 0
+        End If
+        ' lBBAN inneholder lengden på hele IBAN. NO=15
+        ' 
+        ' Legg landskoden med "00" bak BBAN.
+
+        BBANCheck = (BBAN & LandKode_2Tegn.ToLower & "00")
+        ' Erstatte bokstavene, dvs abcd.... med verdiene 10, 11, 12, 13...
+        ' NO=2324, a=10 og oppover.
+        BBANCheck = BBANCheck.Replace("a", "10") _
+                .Replace("b", "11") _
+                .Replace("c", "12") _
+                .Replace("d", "13") _
+                .Replace("e", "14") _
+                .Replace("f", "15")
+        ' The replacements are chained in alphabet order. Only lower-case letters are converted.
+        BBANCheck = BBANCheck.Replace("g", "16") _
+                .Replace("h", "17") _
+                .Replace("i", "18") _
+                .Replace("j", "19") _
+                .Replace("k", "20") _
+                .Replace("l", "21")
+        BBANCheck = BBANCheck.Replace("m", "22") _
+                .Replace("n", "23") _
+                .Replace("o", "24") _
+                .Replace("p", "25") _
+                .Replace("q", "26") _
+                .Replace("r", "27")
+        BBANCheck = BBANCheck.Replace("s", "28") _
+                .Replace("t", "29") _
+                .Replace("u", "30") _
+                .Replace("v", "31") _
+                .Replace("w", "32") _
+                .Replace("x", "33")
+        BBANCheck = BBANCheck.Replace("y", "34") _
+                .Replace("z", "35") _
+                .Replace(" ", "")
+        ' at this point, BBANCheck (which is a dummy to carry the value) contains a string, that contains digits.
+
+        If Not IsNumeric(BBANCheck) Then Return 0
+
+        ' Kontrollsiffer: 98 - (BBANCheck Mod 97), regnet siffer for siffer så lange tall ikke mister presisjon.
+        Dim nRest As Integer = 0
+        For Each cSiffer As Char In BBANCheck
+            If cSiffer >= "0"c AndAlso cSiffer <= "9"c Then
+                ' The remainder is updated one digit at a time, so it stays below 97 and nRest *
+                ' 10 + 9 is at most 969, which fits an Integer. The whole digit string would
+                ' overflow it. Characters other than 0-9 are skipped.
+                nRest = (nRest * 10 + (AscW(cSiffer) - AscW("0"c))) Mod 97
+            End If
+        Next
+        ' nRest is always 0 to 96, so the check value is 2 to 98. For example, a remainder of 93
+        ' gives 5.
+        nMod97 = 98 - nRest
+        Resultat = ""
+
+        ' A single-digit check value is padded to two characters, so 5 becomes "05" and the result
+        ' keeps its fixed length.
+        If nMod97 < 10 Then
+            Resultat = LandKode_2Tegn.ToUpper & "0" & CStr(nMod97) & BBAN
+
+        ElseIf nMod97 > 99 Then
+            Return 0
+
+        Else
+            ' Here the value is 10 to 98 and always has two digits.
+            Resultat = LandKode_2Tegn.ToUpper & nMod97 & BBAN
+        End If
+
+        ' Som en standard, send hele IBAN nå.
+        Return Resultat
+
+    End Function
+
+End Module

@@ -1,5 +1,32 @@
 Partial Module modBeregninger
     ''' <summary>
+    ''' Type modulus beregning for ModulusBeregninger
+    ''' </summary>
+    Public Enum Modulus
+        Mod10
+        Mod11
+    End Enum
+
+    ''' <summary>
+    ''' Kjønn for LagSSN og RandomIndividnummer. Verdiene er indeksene i cboKjonn.
+    ''' </summary>
+    Public Enum SSN_Kjonn
+        Begge = 0
+        KunKvinner = 1
+        KunMenn = 2
+    End Enum
+
+    ''' <summary>
+    ''' Type fødselsnummer for LagSSN. Verdiene er indeksene i cboFodselsnummer.
+    ''' </summary>
+    Public Enum SSN_Type
+        Vanlig = 0
+        DNummer = 1
+        FHNummer = 2
+        HNummer = 3
+    End Enum
+
+    ''' <summary>
     ''' Utfører forskjellige typer modulus beregninger
     ''' </summary>
     ''' <param name="strTallserie">Tallserie som skal utføres kontroll på.</param>

@@ -183,4 +183,225 @@ ByVal LandKode_2Tegn As String
 
     End Function
 
+    ''' <summary>
+    ''' Formaterer IBAN til utskriftsform: store bokstaver i grupper på fire tegn.
+    ''' </summary>
+    ''' <param name="strIBAN">IBAN slik den er skrevet inn. Skilletegnene som SjekkIBAN godtar fjernes.</param>
+    ''' <returns>String IBAN - NO93 8601 1117 947</returns>
+    Public Function FormaterIBAN(ByVal strIBAN As String) As String
+        Dim strIban1 As String = strIBAN.Replace(" ", "").Replace("/", "").Replace(":", "").Replace("\", "").Replace("+", "").Replace("-", "").Replace("*", "").Replace(".", "").ToUpper
+        Dim i As Integer
+
+        ' Mellomrom settes inn bakfra, så posisjonene foran ikke flytter seg.
+        For i = ((strIban1.Length - 1) \ 4) * 4 To 4 Step -4
+            strIban1 = strIban1.Insert(i, " ")
+        Next
+        Return strIban1
+    End Function
+
+    ''' <summary>
+    ''' Henter det norske navnet på landet som landskoden foran i IBAN tilhører.
+    ''' </summary>
+    ''' <param name="strIBAN">IBAN slik den er skrevet inn. Skilletegnene som SjekkIBAN godtar fjernes.</param>
+    ''' <param name="bMedLandKode">True legger landskoden til bak navnet, f.eks. Norge (NO).</param>
+    ''' <returns>Landets navn, eller landskoden selv hvis landet ikke er i tabellen.</returns>
+    Public Function SjekkIBAN_LandNavn(ByVal strIBAN As String, ByVal bMedLandKode As Boolean) As String
+        Dim strLandKode As String = Mid(strIBAN.Replace(" ", "").Replace("/", "").Replace(":", "").Replace("\", "").Replace("+", "").Replace("-", "").Replace("*", "").Replace(".", ""), 1, 2).ToUpper
+        Dim strLandNavn As String
+
+        Select Case (strLandKode)
+            Case "AD" : strLandNavn = "Andorra"
+            Case "AE" : strLandNavn = "De forente arabiske emirater"
+            Case "AL" : strLandNavn = "Albania"
+            Case "AO" : strLandNavn = "Angola"
+            Case "AT" : strLandNavn = "Østerrike"
+            Case "AZ" : strLandNavn = "Aserbajdsjan"
+            Case "BA" : strLandNavn = "Bosnia-Hercegovina"
+            Case "BE" : strLandNavn = "Belgia"
+            Case "BF" : strLandNavn = "Burkina Faso"
+            Case "BG" : strLandNavn = "Bulgaria"
+            Case "BH" : strLandNavn = "Bahrain"
+            Case "BI" : strLandNavn = "Burundi"
+            Case "BJ" : strLandNavn = "Benin"
+            Case "BR" : strLandNavn = "Brasil"
+            Case "CH" : strLandNavn = "Sveits"
+            Case "CI" : strLandNavn = "Elfenbenskysten"
+            Case "CM" : strLandNavn = "Kamerun"
+            Case "CR" : strLandNavn = "Costa Rica"
+            Case "CV" : strLandNavn = "Kapp Verde"
+            Case "CY" : strLandNavn = "Kypros"
+            Case "CZ" : strLandNavn = "Tsjekkia"
+            Case "DE" : strLandNavn = "Tyskland"
+            Case "DK" : strLandNavn = "Danmark"
+            Case "DO" : strLandNavn = "Den dominikanske republikk"
+            Case "DZ" : strLandNavn = "Algerie"
+            Case "EE" : strLandNavn = "Estland"
+            Case "ES" : strLandNavn = "Spania"
+            Case "FI" : strLandNavn = "Finland"
+            Case "FO" : strLandNavn = "Færøyene"
+            Case "FR" : strLandNavn = "Frankrike"
+            Case "GB" : strLandNavn = "Storbritannia"
+            Case "GE" : strLandNavn = "Georgia"
+            Case "GI" : strLandNavn = "Gibraltar"
+            Case "GL" : strLandNavn = "Grønland"
+            Case "GR" : strLandNavn = "Hellas"
+            Case "GT" : strLandNavn = "Guatemala"
+            Case "HR" : strLandNavn = "Kroatia"
+            Case "HU" : strLandNavn = "Ungarn"
+            Case "IE" : strLandNavn = "Irland"
+            Case "IL" : strLandNavn = "Israel"
+            Case "IR" : strLandNavn = "Iran"
+            Case "IS" : strLandNavn = "Island"
+            Case "IT" : strLandNavn = "Italia"
+            Case "JO" : strLandNavn = "Jordan"
+            Case "KW" : strLandNavn = "Kuwait"
+            Case "KZ" : strLandNavn = "Kasakhstan"
+            Case "LB" : strLandNavn = "Libanon"
+            Case "LI" : strLandNavn = "Liechtenstein"
+            Case "LT" : strLandNavn = "Litauen"
+            Case "LU" : strLandNavn = "Luxembourg"
+            Case "LV" : strLandNavn = "Latvia"
+            Case "MC" : strLandNavn = "Monaco"
+            Case "MD" : strLandNavn = "Moldova"
+            Case "ME" : strLandNavn = "Montenegro"
+            Case "MG" : strLandNavn = "Madagaskar"
+            Case "MK" : strLandNavn = "Nord-Makedonia"
+            Case "ML" : strLandNavn = "Mali"
+            Case "MR" : strLandNavn = "Mauritania"
+            Case "MT" : strLandNavn = "Malta"
+            Case "MU" : strLandNavn = "Mauritius"
+            Case "MZ" : strLandNavn = "Mosambik"
+            Case "NL" : strLandNavn = "Nederland"
+            Case "NO" : strLandNavn = "Norge"
+            Case "PK" : strLandNavn = "Pakistan"
+            Case "PL" : strLandNavn = "Polen"
+            Case "PS" : strLandNavn = "Palestina"
+            Case "PT" : strLandNavn = "Portugal"
+            Case "QA" : strLandNavn = "Qatar"
+            Case "RO" : strLandNavn = "Romania"
+            Case "RS" : strLandNavn = "Serbia"
+            Case "SA" : strLandNavn = "Saudi-Arabia"
+            Case "SE" : strLandNavn = "Sverige"
+            Case "SI" : strLandNavn = "Slovenia"
+            Case "SK" : strLandNavn = "Slovakia"
+            Case "SM" : strLandNavn = "San Marino"
+            Case "SN" : strLandNavn = "Senegal"
+            Case "TL" : strLandNavn = "Øst-Timor"
+            Case "TN" : strLandNavn = "Tunisia"
+            Case "TR" : strLandNavn = "Tyrkia"
+            Case "UA" : strLandNavn = "Ukraina"
+            Case "VG" : strLandNavn = "De britiske jomfruøyer"
+            Case "XK" : strLandNavn = "Kosovo"
+            Case Else : Return strLandKode
+        End Select
+
+        If bMedLandKode Then
+            strLandNavn = strLandNavn & " (" & strLandKode & ")"
+        End If
+        Return strLandNavn
+    End Function
+
+    ''' <summary>
+    ''' Henter bankkoden, og filialkoden der landet har en, slik de står sammen i BBAN.
+    ''' Posisjonene er de som IBAN-registeret gir for hvert land.
+    ''' </summary>
+    ''' <param name="strIBAN">IBAN slik den er skrevet inn. Skilletegnene som SjekkIBAN godtar fjernes.</param>
+    ''' <returns>String bank- og filialkode, f.eks. 8601 for NO9386011117947. Nothing hvis landet ikke er i tabellen.</returns>
+    Public Function HentBankBranchCode(ByVal strIBAN As String) As String
+        Dim strIban1 As String = strIBAN.Replace(" ", "").Replace("/", "").Replace(":", "").Replace("\", "").Replace("+", "").Replace("-", "").Replace("*", "").Replace(".", "").ToUpper
+        ' Startposisjon i BBAN (1 = første tegn etter kontrollsifrene) og antall tegn.
+        Dim iStart As Integer = 1
+        Dim iLengde As Integer = 0
+
+        Select Case (Mid(strIban1, 1, 2))
+            Case "AD" : iLengde = 8
+            Case "AE" : iLengde = 3
+            Case "AL" : iLengde = 7
+            Case "AO" : iLengde = 8
+            Case "AT" : iLengde = 5
+            Case "AZ" : iLengde = 4
+            Case "BA" : iLengde = 6
+            Case "BE" : iLengde = 3
+            Case "BF" : iLengde = 10
+            Case "BG" : iLengde = 8
+            Case "BH" : iLengde = 4
+            Case "BI" : iLengde = 10
+            Case "BJ" : iLengde = 10
+            Case "BR" : iLengde = 13
+            Case "CH" : iLengde = 5
+            Case "CI" : iLengde = 10
+            Case "CM" : iLengde = 10
+            Case "CR" : iLengde = 3
+            Case "CV" : iLengde = 8
+            Case "CY" : iLengde = 8
+            Case "CZ" : iLengde = 4
+            Case "DE" : iLengde = 8
+            Case "DK" : iLengde = 4
+            Case "DO" : iLengde = 4
+            Case "DZ" : iLengde = 8
+            Case "EE" : iLengde = 2
+            Case "ES" : iLengde = 8
+            Case "FI" : iLengde = 3
+            Case "FO" : iLengde = 4
+            Case "FR" : iLengde = 10
+            Case "GB" : iLengde = 10
+            Case "GE" : iLengde = 2
+            Case "GI" : iLengde = 4
+            Case "GL" : iLengde = 4
+            Case "GR" : iLengde = 7
+            Case "GT" : iLengde = 4
+            Case "HR" : iLengde = 7
+            Case "HU" : iLengde = 7
+            Case "IE" : iLengde = 10
+            Case "IL" : iLengde = 6
+            Case "IR" : iLengde = 3
+            Case "IS" : iLengde = 4
+            Case "IT" : iStart = 2 : iLengde = 10
+            Case "JO" : iLengde = 8
+            Case "KW" : iLengde = 4
+            Case "KZ" : iLengde = 3
+            Case "LB" : iLengde = 4
+            Case "LI" : iLengde = 5
+            Case "LT" : iLengde = 5
+            Case "LU" : iLengde = 3
+            Case "LV" : iLengde = 4
+            Case "MC" : iLengde = 10
+            Case "MD" : iLengde = 2
+            Case "ME" : iLengde = 3
+            Case "MG" : iLengde = 10
+            Case "MK" : iLengde = 3
+            Case "ML" : iLengde = 10
+            Case "MR" : iLengde = 10
+            Case "MT" : iLengde = 9
+            Case "MU" : iLengde = 8
+            Case "MZ" : iLengde = 8
+            Case "NL" : iLengde = 4
+            Case "NO" : iLengde = 4
+            Case "PK" : iLengde = 4
+            Case "PL" : iLengde = 8
+            Case "PS" : iLengde = 4
+            Case "PT" : iLengde = 8
+            Case "QA" : iLengde = 4
+            Case "RO" : iLengde = 4
+            Case "RS" : iLengde = 3
+            Case "SA" : iLengde = 2
+            Case "SE" : iLengde = 3
+            Case "SI" : iLengde = 5
+            Case "SK" : iLengde = 4
+            Case "SM" : iStart = 2 : iLengde = 10
+            Case "SN" : iLengde = 10
+            Case "TL" : iLengde = 3
+            Case "TN" : iLengde = 5
+            Case "TR" : iLengde = 5
+            Case "UA" : iLengde = 6
+            Case "VG" : iLengde = 4
+            Case "XK" : iLengde = 4
+        End Select
+
+        If iLengde = 0 Then
+            Return Nothing
+        End If
+        Return Mid(strIban1, 4 + iStart, iLengde)
+    End Function
+
 End Module

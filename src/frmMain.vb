@@ -610,7 +610,8 @@ Public Class frmMain
         If TextBox.Lines.Length = 0 Then Exit Sub
 
         'Tilordne verdier for selection line
-        intChar = TextBox.GetLineFromCharIndex(TextBox.SelectionStart)
+        ' Line breaks before the caret give the line index; Mono's GetLineFromCharIndex counts from 1.
+        intChar = UBound(Split(Mid(TextBox.Text, 1, TextBox.SelectionStart), vbLf))
         ' Length of the line holding the caret, which the click has just placed.
         intlength = TextBox.Lines(intChar).Length
 

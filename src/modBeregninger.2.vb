@@ -184,12 +184,21 @@ ByVal LandKode_2Tegn As String
     End Function
 
     ''' <summary>
+    ''' Fjerner skilletegnene som SjekkIBAN godtar, og gir IBAN med store bokstaver.
+    ''' </summary>
+    ''' <param name="strIBAN">IBAN slik den er skrevet inn.</param>
+    ''' <returns>String IBAN uten skilletegn - NO9386011117947</returns>
+    Private Function RensIBAN(ByVal strIBAN As String) As String
+        Return strIBAN.Replace(" ", "").Replace("/", "").Replace(":", "").Replace("\", "").Replace("+", "").Replace("-", "").Replace("*", "").Replace(".", "").ToUpper
+    End Function
+
+    ''' <summary>
     ''' Formaterer IBAN til utskriftsform: store bokstaver i grupper på fire tegn.
     ''' </summary>
     ''' <param name="strIBAN">IBAN slik den er skrevet inn. Skilletegnene som SjekkIBAN godtar fjernes.</param>
     ''' <returns>String IBAN - NO93 8601 1117 947</returns>
     Public Function FormaterIBAN(ByVal strIBAN As String) As String
-        Dim strIban1 As String = strIBAN.Replace(" ", "").Replace("/", "").Replace(":", "").Replace("\", "").Replace("+", "").Replace("-", "").Replace("*", "").Replace(".", "").ToUpper
+        Dim strIban1 As String = RensIBAN(strIBAN)
         Dim i As Integer
 
         ' Mellomrom settes inn bakfra, så posisjonene foran ikke flytter seg.
@@ -206,7 +215,7 @@ ByVal LandKode_2Tegn As String
     ''' <param name="bMedLandKode">True legger landskoden til bak navnet, f.eks. Norge (NO).</param>
     ''' <returns>Landets navn, eller landskoden selv hvis landet ikke er i tabellen.</returns>
     Public Function SjekkIBAN_LandNavn(ByVal strIBAN As String, ByVal bMedLandKode As Boolean) As String
-        Dim strLandKode As String = Mid(strIBAN.Replace(" ", "").Replace("/", "").Replace(":", "").Replace("\", "").Replace("+", "").Replace("-", "").Replace("*", "").Replace(".", ""), 1, 2).ToUpper
+        Dim strLandKode As String = Mid(RensIBAN(strIBAN), 1, 2)
         Dim strLandNavn As String
 
         Select Case (strLandKode)
@@ -308,7 +317,7 @@ ByVal LandKode_2Tegn As String
     ''' <param name="strIBAN">IBAN slik den er skrevet inn. Skilletegnene som SjekkIBAN godtar fjernes.</param>
     ''' <returns>String bank- og filialkode, f.eks. 8601 for NO9386011117947. Nothing hvis landet ikke er i tabellen.</returns>
     Public Function HentBankBranchCode(ByVal strIBAN As String) As String
-        Dim strIban1 As String = strIBAN.Replace(" ", "").Replace("/", "").Replace(":", "").Replace("\", "").Replace("+", "").Replace("-", "").Replace("*", "").Replace(".", "").ToUpper
+        Dim strIban1 As String = RensIBAN(strIBAN)
         ' Startposisjon i BBAN (1 = første tegn etter kontrollsifrene) og antall tegn.
         Dim iStart As Integer = 1
         Dim iLengde As Integer = 0

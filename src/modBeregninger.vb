@@ -632,7 +632,7 @@ Partial Module modBeregninger
             Return (False)
         End If
 
-        strIban1 = strIBAN.Replace(" ", "").Replace("/", "").Replace(":", "").Replace("\", "").Replace("+", "").Replace("-", "").Replace("*", "").Replace(".", "")
+        strIban1 = RensIBAN(strIBAN)
         iLongNumber = strIban1.Length
 
         'Deler inn den originale kontonummeret

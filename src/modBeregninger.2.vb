@@ -115,7 +115,7 @@ ByVal LandKode_2Tegn As String
         ' 
         ' Legg landskoden med "00" bak BBAN.
 
-        BBANCheck = (BBAN & LandKode_2Tegn.ToLower & "00")
+        BBANCheck = (BBAN.ToLower & LandKode_2Tegn.ToLower & "00")
         ' Erstatte bokstavene, dvs abcd.... med verdiene 10, 11, 12, 13...
         ' NO=2324, a=10 og oppover.
         BBANCheck = BBANCheck.Replace("a", "10") _
@@ -124,7 +124,7 @@ ByVal LandKode_2Tegn As String
                 .Replace("d", "13") _
                 .Replace("e", "14") _
                 .Replace("f", "15")
-        ' The replacements are chained in alphabet order. Only lower-case letters are converted.
+        ' The replacements are chained in alphabet order., on the lower-cased BBAN and country code.
         BBANCheck = BBANCheck.Replace("g", "16") _
                 .Replace("h", "17") _
                 .Replace("i", "18") _

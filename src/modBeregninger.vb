@@ -627,8 +627,8 @@ Partial Module modBeregninger
         Dim strIban3 As String
         Dim UpSplit As String
 
-        ' This length is measured before the separators are removed.
-        If strIBAN.Length < 5 Then
+        ' This length is measured after the separators are removed.
+        If RensIBAN(strIBAN).Length < 5 Then
             Return (False)
         End If
 

@@ -83,6 +83,7 @@ Public Class JobTests
                 Assert.Matches("^NO[0-9]{2}" & kontoer(i) & "$", ibaner(i))
                 Assert.True(SjekkIBAN(ibaner(i)), ibaner(i))
             Next
+            Assert.Equal("GB29NWBK60161331926819", SjekkIBAN_BeregneIBAN("NWBK60161331926819", "GB"))
         End Using
     End Sub
 

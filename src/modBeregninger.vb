@@ -316,9 +316,9 @@ Partial Module modBeregninger
             iMinIndividnumber = 500
             iMaxIndividnummer = 749
         ElseIf iAar >= 1900 And iAar <= 1999 Then
-            ' Next(1, 6) yields 1 to 5, so four draws in five use 000–499 and the rest use
-            ' 900–999.
-            If New Random(CInt(DateTime.Now.Millisecond.ToString * Rnd())).Next(1, 6) < 5 Then
+            ' Next(1, 6) yields 1 to 5, so from 1940 four draws in five use 000–499 and the rest
+            ' use 900–999. Before 1940 only 000–499 is used.
+            If iAar < 1940 Or New Random(CInt(DateTime.Now.Millisecond.ToString * Rnd())).Next(1, 6) < 5 Then
                 iMinIndividnumber = 0
                 iMaxIndividnummer = 499
             Else
@@ -334,7 +334,7 @@ Partial Module modBeregninger
         'Individnummer							
         'Fødselsår		'Individnummer							
         '1855-1899		500-749							
-        '1900-1999		000-499 eller 900-999							
+        '1900-1999		000-499 (1940-1999 også 900-999)
         '2000-2039		500-999							
         '################################################################
 
@@ -409,7 +409,7 @@ Partial Module modBeregninger
     ''' Individnummer
     ''' Fødselsår		'Individnummer	
     ''' 1855-1899		500-749	
-    ''' 1900-1999		000-499 eller 900-999
+    ''' 1900-1999		000-499 (1940-1999 også 900-999)
     ''' 2000-2039		500-999							
     ''' </remarks>
     Public Function RandomIndividnummer(ByVal intMinIndividnummer As Integer, _
@@ -417,7 +417,7 @@ Partial Module modBeregninger
                               ByVal Kjonn As SSN_Kjonn)
 
         Dim iIndividnummer As Integer = 0
-        iIndividnummer = New Random(CInt(DateTime.Now.Millisecond * Rnd() * Rnd())).Next(intMinIndividnummer, intMaxIndividnummer)
+        iIndividnummer = New Random(CInt(DateTime.Now.Millisecond * Rnd() * Rnd())).Next(intMinIndividnummer, intMaxIndividnummer + 1)
         Dim strIndividnummer As String = ""
         ' Pads the number to three digits, so 7 becomes "007" and 42 becomes "042".
         If iIndividnummer.ToString.Length = 1 Then
@@ -460,10 +460,14 @@ Partial Module modBeregninger
         Dim dtFraDato As Date = FraDato
         Dim lTotalDager As Long
 
-        ' TilDato must not be before FraDato, because a negative span makes Random.Next throw.
+        ' A TilDato before FraDato swaps the two, since a negative span makes Random.Next throw.
         ' Equal dates return FraDato.
+        If TilDato < FraDato Then
+            dtFraDato = TilDato
+            TilDato = FraDato
+        End If
         lTotalDager = DateDiff(DateInterval.Day, dtFraDato, TilDato)      'Regner ut avstand mellom dato
-        lTotalDager = New Random(CInt(DateTime.Now.Millisecond * Rnd())).Next(0, lTotalDager)    'Lager tilfeldig valgt dagsantall
+        lTotalDager = New Random(CInt(DateTime.Now.Millisecond * Rnd())).Next(0, lTotalDager + 1)    'Lager tilfeldig valgt dagsantall
         dtFraDato = DateAdd(DateInterval.Day, lTotalDager, dtFraDato)  'Legger tilfeldig valgt dagsantall til for å finne dato, og returnerer den.
         Return dtFraDato
     End Function

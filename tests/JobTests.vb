@@ -60,6 +60,11 @@ Public Class JobTests
                     Assert.InRange(Fodselsdato(nr), f.dtpFra.Value, f.dtpTil.Value)
                 Next
             Next
+            ' Fra etter Til gir datoer mellom de to.
+            f.dtpFra.Value = New Date(1996, 1, 1)
+            For Each nr In f.txtResult1.Lines
+                Assert.InRange(Fodselsdato(nr), f.dtpTil.Value, f.dtpFra.Value)
+            Next
             f.cboFodselsnummer.SelectedIndex = 2
             Assert.False(f.panelFodselsnummer.Enabled)
             For Each nr In f.txtResult1.Lines

@@ -51,10 +51,12 @@ Public Class RuleTests
 
     <Theory>
     <InlineData(1860)>
+    <InlineData(1920)>
     <InlineData(1960)>
     <InlineData(2010)>
     Public Sub Fodselsnummer_faar_individnummer_for_sitt_aarhundre(aar As Integer)
         Using f = VisSkjema()
+            SkrivOgForlat(f, f.txtAntall, "100")
             f.rbFodselsnummer.Checked = True
             f.dtpFra.Value = New Date(aar, 1, 1)
             f.dtpTil.Value = New Date(aar + 1, 12, 31)

@@ -124,7 +124,7 @@ ByVal LandKode_2Tegn As String
                 .Replace("d", "13") _
                 .Replace("e", "14") _
                 .Replace("f", "15")
-        ' The replacements are chained in alphabet order., on the lower-cased BBAN and country code.
+        ' The replacements are chained in alphabet order, on the lower-cased BBAN and country code.
         BBANCheck = BBANCheck.Replace("g", "16") _
                 .Replace("h", "17") _
                 .Replace("i", "18") _

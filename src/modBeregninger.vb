@@ -631,12 +631,12 @@ Partial Module modBeregninger
         Dim strIban3 As String
         Dim UpSplit As String
 
+        strIban1 = RensIBAN(strIBAN)
         ' This length is measured after the separators are removed.
-        If RensIBAN(strIBAN).Length < 5 Then
+        If strIban1.Length < 5 Then
             Return (False)
         End If
 
-        strIban1 = RensIBAN(strIBAN)
         iLongNumber = strIban1.Length
 
         'Deler inn den originale kontonummeret

@@ -198,14 +198,14 @@ ByVal LandKode_2Tegn As String
     ''' <param name="strIBAN">IBAN slik den er skrevet inn. Skilletegnene som SjekkIBAN godtar fjernes.</param>
     ''' <returns>String IBAN - NO93 8601 1117 947</returns>
     Public Function FormaterIBAN(ByVal strIBAN As String) As String
-        Dim strIban1 As String = RensIBAN(strIBAN)
+        Dim strRensetIBAN As String = RensIBAN(strIBAN)
         Dim i As Integer
 
         ' Mellomrom settes inn bakfra, så posisjonene foran ikke flytter seg.
-        For i = ((strIban1.Length - 1) \ 4) * 4 To 4 Step -4
-            strIban1 = strIban1.Insert(i, " ")
+        For i = ((strRensetIBAN.Length - 1) \ 4) * 4 To 4 Step -4
+            strRensetIBAN = strRensetIBAN.Insert(i, " ")
         Next
-        Return strIban1
+        Return strRensetIBAN
     End Function
 
     ''' <summary>
@@ -317,12 +317,12 @@ ByVal LandKode_2Tegn As String
     ''' <param name="strIBAN">IBAN slik den er skrevet inn. Skilletegnene som SjekkIBAN godtar fjernes.</param>
     ''' <returns>String bank- og filialkode, f.eks. 8601 for NO9386011117947. Nothing hvis landet ikke er i tabellen.</returns>
     Public Function HentBankBranchCode(ByVal strIBAN As String) As String
-        Dim strIban1 As String = RensIBAN(strIBAN)
+        Dim strRensetIBAN As String = RensIBAN(strIBAN)
         ' Startposisjon i BBAN (1 = første tegn etter kontrollsifrene) og antall tegn.
         Dim iStart As Integer = 1
         Dim iLengde As Integer = 0
 
-        Select Case (Mid(strIban1, 1, 2))
+        Select Case (Mid(strRensetIBAN, 1, 2))
             Case "AD" : iLengde = 8
             Case "AE" : iLengde = 3
             Case "AL" : iLengde = 7
@@ -410,7 +410,7 @@ ByVal LandKode_2Tegn As String
         If iLengde = 0 Then
             Return Nothing
         End If
-        Return Mid(strIban1, 4 + iStart, iLengde)
+        Return Mid(strRensetIBAN, 4 + iStart, iLengde)
     End Function
 
 End Module

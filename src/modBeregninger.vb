@@ -189,8 +189,8 @@ Partial Module modBeregninger
     Public Function SjekkSSN_Kjonn(ByVal FodselsNr As String) As String
         ' The ninth digit is the last digit of the individual number: even means female and odd
         ' means male. Only position 9 is read, so 9 or 11 digits both work.
-        Dim iStatus As Integer = Mid(FodselsNr, 9, 1)
-        If iStatus Mod 2 = 0 Then
+        Dim iKjonnSiffer As Integer = Mid(FodselsNr, 9, 1)
+        If iKjonnSiffer Mod 2 = 0 Then
             Return "F"
         Else
             Return "M"
@@ -206,37 +206,37 @@ Partial Module modBeregninger
     Public Function SjekkSSN_Fodselsar(ByVal FodselsNr As String) As Integer
         ' Digits 7–9 are the individual number and digits 5–6 the two-digit year. The range of the
         ' individual number decides the century.
-        Dim iTemp As String = CInt(Mid(FodselsNr, 7, 3))
-        Dim iStatus As Integer = Mid(FodselsNr, 5, 2)
-        Dim strFodselsar As Integer = 0
+        Dim iIndividnummer As Integer = CInt(Mid(FodselsNr, 7, 3))
+        Dim iAar As Integer = Mid(FodselsNr, 5, 2)
+        Dim iFodselsar As Integer = 0
 
         '1900-1999
-        If iTemp < 500 Then
-            strFodselsar = 1900 + iStatus
+        If iIndividnummer < 500 Then
+            iFodselsar = 1900 + iAar
         Else
             '1855-1899
-            If iTemp < 750 And iStatus >= 55 Then
+            If iIndividnummer < 750 And iAar >= 55 Then
                 ' This test runs before the 2000s test. Individual number 600 with year 60 gives
                 ' 1860, while 600 with year 10 falls through and gives 2010.
-                strFodselsar = 1800 + iStatus
-                Return strFodselsar
+                iFodselsar = 1800 + iAar
+                Return iFodselsar
             End If
 
             '1940-1999
-            If iTemp >= 900 And iTemp <= 999 And iStatus >= 40 Then
-                strFodselsar = 1900 + iStatus
-                Return strFodselsar
+            If iIndividnummer >= 900 And iIndividnummer <= 999 And iAar >= 40 Then
+                iFodselsar = 1900 + iAar
+                Return iFodselsar
             End If
 
             '2000-2039
-            If iStatus < 40 Then
-                strFodselsar = 2000 + iStatus
+            If iAar < 40 Then
+                iFodselsar = 2000 + iAar
             End If
         End If
 
         ' Returns 0 when no rule matches, for example individual number 750–899 with a year of 40
         ' or more.
-        Return strFodselsar
+        Return iFodselsar
     End Function
     ''' <summary>
     ''' Henter type nummer fra fødselsnummer
@@ -297,7 +297,7 @@ Partial Module modBeregninger
                            Optional ByVal TypeSSN As SSN_Type = SSN_Type.Vanlig)
 
         Dim dtDate As Date
-        Dim strTemp As String = ""
+        Dim strIndividnummer As String = ""
         Dim strSSN As String = ""
         Dim iAar As Integer
 
@@ -308,25 +308,25 @@ Partial Module modBeregninger
         iAar = Format(dtDate, "yyyy")
 
         ' Years outside 1855–2039 leave both limits at 0.
-        Dim iMinIndividnumber As Integer = 0
+        Dim iMinIndividnummer As Integer = 0
         Dim iMaxIndividnummer As Integer = 0
 
         'Angir nedre og ovre grense for fødte i forskjellige århundrer
         If iAar >= 1855 And iAar <= 1899 Then
-            iMinIndividnumber = 500
+            iMinIndividnummer = 500
             iMaxIndividnummer = 749
         ElseIf iAar >= 1900 And iAar <= 1999 Then
             ' Next(1, 6) yields 1 to 5, so from 1940 four draws in five use 000–499 and the rest
             ' use 900–999. Before 1940 only 000–499 is used.
             If iAar < 1940 Or New Random(CInt(DateTime.Now.Millisecond.ToString * Rnd())).Next(1, 6) < 5 Then
-                iMinIndividnumber = 0
+                iMinIndividnummer = 0
                 iMaxIndividnummer = 499
             Else
-                iMinIndividnumber = 900
+                iMinIndividnummer = 900
                 iMaxIndividnummer = 999
             End If
         ElseIf iAar >= 2000 And iAar <= 2039 Then
-            iMinIndividnumber = 500
+            iMinIndividnummer = 500
             iMaxIndividnummer = 999
         End If
 
@@ -338,58 +338,58 @@ Partial Module modBeregninger
         '2000-2039		500-999							
         '################################################################
 
-        strTemp = RandomIndividnummer(iMinIndividnumber, iMaxIndividnummer, Kjonn)
+        strIndividnummer = RandomIndividnummer(iMinIndividnummer, iMaxIndividnummer, Kjonn)
 
         'Proper SSN NO
-        Dim strOrgResult As String = ""
+        Dim strKontrollsiffer As String = ""
         If TypeSSN = SSN_Type.Vanlig Then
             ' The six date digits plus three individual digits make the nine digits that the check
             ' digits are computed from.
-            strSSN = Format(dtDate, "ddMMyy") & strTemp
-            strOrgResult = SjekkSSN_BeregneKontrollsiffer(strSSN)
-            strSSN = strSSN & strOrgResult
+            strSSN = Format(dtDate, "ddMMyy") & strIndividnummer
+            strKontrollsiffer = SjekkSSN_BeregneKontrollsiffer(strSSN)
+            strSSN = strSSN & strKontrollsiffer
             'Retries generation until the control digits are valid
-            If Not (strOrgResult.Length = 2) Then
+            If Not (strKontrollsiffer.Length = 2) Then
                 ' Some individual numbers give a check digit of 10 and have no valid number, so
                 ' new ones are drawn until two check digits come back.
-                Do While Not (strOrgResult.Length = 2)
-                    strTemp = RandomIndividnummer(iMinIndividnumber, iMaxIndividnummer, Kjonn)
-                    strSSN = Format(dtDate, "ddMMyy") & strTemp
-                    strOrgResult = SjekkSSN_BeregneKontrollsiffer(strSSN)
-                    strSSN = strSSN & strOrgResult
+                Do While Not (strKontrollsiffer.Length = 2)
+                    strIndividnummer = RandomIndividnummer(iMinIndividnummer, iMaxIndividnummer, Kjonn)
+                    strSSN = Format(dtDate, "ddMMyy") & strIndividnummer
+                    strKontrollsiffer = SjekkSSN_BeregneKontrollsiffer(strSSN)
+                    strSSN = strSSN & strKontrollsiffer
                 Loop
             End If
         ElseIf TypeSSN = SSN_Type.DNummer Then
             ' The date string is added as a number, which raises the day by 40: 110294 + 400000 =
             ' 510294. The day is at least 01, so the sum always has six digits.
-            strSSN = (Format(dtDate, "ddMMyy") + 400000) & strTemp
-            strOrgResult = SjekkSSN_BeregneKontrollsiffer(strSSN)
-            strSSN = strSSN & strOrgResult
+            strSSN = (Format(dtDate, "ddMMyy") + 400000) & strIndividnummer
+            strKontrollsiffer = SjekkSSN_BeregneKontrollsiffer(strSSN)
+            strSSN = strSSN & strKontrollsiffer
             'Retries generation until the control digits are valid
-            If Not (strOrgResult.Length = 2) Then
-                Do While Not (strOrgResult.Length = 2)
-                    strTemp = RandomIndividnummer(iMinIndividnumber, iMaxIndividnummer, Kjonn)
-                    strSSN = (Format(dtDate, "ddMMyy") + 400000) & strTemp
-                    strOrgResult = SjekkSSN_BeregneKontrollsiffer(strSSN)
-                    strSSN = strSSN & strOrgResult
+            If Not (strKontrollsiffer.Length = 2) Then
+                Do While Not (strKontrollsiffer.Length = 2)
+                    strIndividnummer = RandomIndividnummer(iMinIndividnummer, iMaxIndividnummer, Kjonn)
+                    strSSN = (Format(dtDate, "ddMMyy") + 400000) & strIndividnummer
+                    strKontrollsiffer = SjekkSSN_BeregneKontrollsiffer(strSSN)
+                    strSSN = strSSN & strKontrollsiffer
                 Loop
             End If
         ElseIf TypeSSN = SSN_Type.HNummer Then
             ' This adds 40 to the month and puts a 1 in front so that a day below 10 keeps its
             ' leading zero. For example, 010294 + 1004000 = 1014294, and dropping the first
             ' character gives 014294.
-            strSSN = (Format(dtDate, "ddMMyy") + 1004000) & strTemp
+            strSSN = (Format(dtDate, "ddMMyy") + 1004000) & strIndividnummer
             strSSN = Mid(strSSN, 2)
-            strOrgResult = SjekkSSN_BeregneKontrollsiffer(strSSN)
-            strSSN = strSSN & strOrgResult
+            strKontrollsiffer = SjekkSSN_BeregneKontrollsiffer(strSSN)
+            strSSN = strSSN & strKontrollsiffer
             'Retries generation until the control digits are valid
-            If Not (strOrgResult.Length = 2) Then
-                Do While Not (strOrgResult.Length = 2)
-                    strTemp = RandomIndividnummer(iMinIndividnumber, iMaxIndividnummer, Kjonn)
-                    strSSN = (Format(dtDate, "ddMMyy") + 1004000) & strTemp
+            If Not (strKontrollsiffer.Length = 2) Then
+                Do While Not (strKontrollsiffer.Length = 2)
+                    strIndividnummer = RandomIndividnummer(iMinIndividnummer, iMaxIndividnummer, Kjonn)
+                    strSSN = (Format(dtDate, "ddMMyy") + 1004000) & strIndividnummer
                     strSSN = Mid(strSSN, 2)
-                    strOrgResult = SjekkSSN_BeregneKontrollsiffer(strSSN)
-                    strSSN = strSSN & strOrgResult
+                    strKontrollsiffer = SjekkSSN_BeregneKontrollsiffer(strSSN)
+                    strSSN = strSSN & strKontrollsiffer
                 Loop
             End If
         End If
@@ -561,14 +561,14 @@ Partial Module modBeregninger
     ''' <returns>Boolean  True => gyldig. False => ugyldig.</returns>
     ''' <remarks></remarks>
     Public Function SjekkNorskBankkontoNr(ByVal BankkontoNr_11Siffer As String)
-        Dim iControlNummer As Integer
+        Dim iControlNumber As Integer
         Dim strBankkonto As String = BankkontoNr_11Siffer.Replace(" ", "").Replace(".", "")      'Tool against data from notes
 
         If Not (strBankkonto.Length = 11) Or Not IsNumeric(strBankkonto) Then
             Return False
         Else
-            iControlNummer = CInt(SjekkNorskBankkontoNr_BeregneKontrollsiffer(Mid(strBankkonto, 1, 10)))
-            If Not (iControlNummer = CInt(Mid(strBankkonto, 11, 1))) Then
+            iControlNumber = CInt(SjekkNorskBankkontoNr_BeregneKontrollsiffer(Mid(strBankkonto, 1, 10)))
+            If Not (iControlNumber = CInt(Mid(strBankkonto, 11, 1))) Then
                 Return False
             End If
             Return True
@@ -607,14 +607,14 @@ Partial Module modBeregninger
     ''' <summary>
     ''' Formaterer det norske bankkontonummeret (11 siffer)
     ''' </summary>
-    ''' <param name="strOrgNr">Bankkontonummer - 11 siffer</param>
+    ''' <param name="strBankkontoNr">Bankkontonummer - 11 siffer</param>
     ''' <returns>String - 9999 99 99999</returns>
     ''' <remarks></remarks>
-    Public Function FormaterNorskBankkontoNr(ByVal strOrgNr As String)
+    Public Function FormaterNorskBankkontoNr(ByVal strBankkontoNr As String)
         ' Inserting at 6 before 4 keeps the earlier index valid: 12345678901 becomes 123456 78901
         ' and then 1234 56 78901.
-        strOrgNr = strOrgNr.Insert(6, " ")
-        Return strOrgNr.Insert(4, " ")
+        strBankkontoNr = strBankkontoNr.Insert(6, " ")
+        Return strBankkontoNr.Insert(4, " ")
     End Function
 
     ''' <summary>
@@ -626,26 +626,26 @@ Partial Module modBeregninger
     Public Function SjekkIBAN(ByVal strIBAN As String)
         Dim strChecker As String
         Dim iLongNumber As Integer
-        Dim strIban1 As String
-        Dim strIban2 As String
-        Dim strIban3 As String
-        Dim UpSplit As String
+        Dim strRensetIBAN As String
+        Dim strLandOgKontrollsiffer As String
+        Dim strBBAN As String
+        Dim strTallserie As String
 
-        strIban1 = RensIBAN(strIBAN)
+        strRensetIBAN = RensIBAN(strIBAN)
         ' This length is measured after the separators are removed.
-        If strIban1.Length < 5 Then
+        If strRensetIBAN.Length < 5 Then
             Return (False)
         End If
 
-        iLongNumber = strIban1.Length
+        iLongNumber = strRensetIBAN.Length
 
         'Deler inn den originale kontonummeret
-        strIban2 = strIban1.Substring(0, 4)
-        strIban3 = strIban1.Substring(4, iLongNumber - 4)
+        strLandOgKontrollsiffer = strRensetIBAN.Substring(0, 4)
+        strBBAN = strRensetIBAN.Substring(4, iLongNumber - 4)
         ' The first four characters, country code and check digits, move to the end. Letters then
         ' become two-digit numbers from A = 10 to Z = 35, so "NO" becomes "2324". Lower-casing
         ' makes upper- and lower-case input map alike.
-        strChecker = strIban3.ToLower & strIban2.ToLower
+        strChecker = strBBAN.ToLower & strLandOgKontrollsiffer.ToLower
 
         'Endrer ALPHA verdiene til NUMMERIC verdier
         strChecker = strChecker.Replace("a", "10").Replace("b", "11").Replace("c", "12").Replace("d", "13").Replace("e", "14").Replace("f", "15")
@@ -674,11 +674,11 @@ Partial Module modBeregninger
 
                 'http://www.codeproject.com/KB/string/Long_Number_Modulus.aspx
 
-                UpSplit = strChecker
+                strTallserie = strChecker
                 ' Leading zeros do not change the remainder. Trimming them lets the first chunk
                 ' take nine significant digits.
-                UpSplit = UpSplit.TrimStart("0")
-                strSplitNumString = Mid(UpSplit, 1, 9)
+                strTallserie = strTallserie.TrimStart("0")
+                strSplitNumString = Mid(strTallserie, 1, 9)
                 iSplitNum = CDbl(strSplitNumString) Mod 97
                 strSplitNumString = CStr(iSplitNum)
                 If strSplitNumString.Length = 1 Then
@@ -689,8 +689,8 @@ Partial Module modBeregninger
                 ' The loop runs while more than nine digits remain from iPos. Each round puts the
                 ' two-digit remainder in front of the next seven digits, so no chunk exceeds nine
                 ' digits and CDbl holds it exactly.
-                Do While UpSplit.Length - iPos - 1 > 7
-                    strSplitNumString = strSplitNumString & Mid(UpSplit, iPos, 7)
+                Do While strTallserie.Length - iPos - 1 > 7
+                    strSplitNumString = strSplitNumString & Mid(strTallserie, iPos, 7)
                     iSplitNum = CDbl(strSplitNumString) Mod 97
                     strSplitNumString = CStr(iSplitNum)
                     If strSplitNumString.Length = 1 Then
@@ -699,16 +699,16 @@ Partial Module modBeregninger
                     iPos = iPos + 7
                 Loop
                 ' The last chunk is at most nine digits plus the two-digit remainder.
-                strSplitNumString = strSplitNumString & Mid(UpSplit, iPos, UpSplit.Length - (iPos - 1))
+                strSplitNumString = strSplitNumString & Mid(strTallserie, iPos, strTallserie.Length - (iPos - 1))
                 iRestCheck = CDbl(strSplitNumString) Mod 97
 
             Else
                 'http://en.csharp-online.net/Mathematics_and_Calendars
 
                 ' 1 is the remainder which will be calculated
-                Dim strLongNumber As Decimal
-                strLongNumber = CDec(strChecker)
-                iRestCheck = Convert.ToInt32(strLongNumber Mod CDec(97))
+                Dim decLongNumber As Decimal
+                decLongNumber = CDec(strChecker)
+                iRestCheck = Convert.ToInt32(decLongNumber Mod CDec(97))
             End If
 
             'Remainder value

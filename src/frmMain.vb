@@ -47,15 +47,15 @@ Public Class frmMain
         txtSjekkResultat.Text = ""
         Dim strNummerSomSjekkes As String = txtSjekkOmGyldig.Text
 
-        Dim strUgyldig As Boolean
+        Dim bUgyldig As Boolean
         Dim strBeskrivelseString As String
         Dim intNummerType As Integer
         Dim strKjonn As String
         Dim strNummerType As String
         Dim intFodselsAar As Integer
-        Dim strMonth As String
-        Dim strMonth2 As String
-        Dim strBankKontoNummer As String
+        Dim strDag As String
+        Dim strMaaned As String
+        Dim strBankBranchCode As String
 
         If strNummerSomSjekkes.Length = 0 Then
             'Do nothing
@@ -147,7 +147,7 @@ Public Class frmMain
 
 
                             '= Sjekk om nummeret er ugyldig av type nummer.
-                            strUgyldig = False
+                            bUgyldig = False
 
                             strBeskrivelseString = FormaterSSN(strNummerSomSjekkes) & " er et gyldig " & strNummerType & "." & vbCrLf
 
@@ -159,7 +159,7 @@ Public Class frmMain
                                 '* Fødselsnummer (første 6 siffer i nummeret indikerer en fødselsdato).
                                 '= Sjekke gyldig fødselsår. For Fødselsnummer må årstallet være gyldig.
                                 If intFodselsAar = 0 Then
-                                    strUgyldig = True
+                                    bUgyldig = True
                                 End If
 
                                 strBeskrivelseString += strSpaceFraLine2 & "Personen er en " & strKjonn & ", og er født den " & Mid(strNummerSomSjekkes, 1, 2) & "." & Mid(strNummerSomSjekkes, 3, 2) & "." & intFodselsAar & "."
@@ -167,46 +167,46 @@ Public Class frmMain
                                 '* D-nummer (første 6 siffer i nummeret er en fødselsdato med 40 lagt til første sifferet).
                                 '= For D-nummer må årstallet være gyldig.
                                 If intFodselsAar = 0 Then
-                                    strUgyldig = True
+                                    bUgyldig = True
                                 End If
 
                                 'Første 2 siffer i D-nummer må være gyldig dag!
                                 'Første sifferette i d-nummer er alltid 4X - men siden dag alltid har ledende nuller må vi trekke fra 40 for å finne "riktig" dagnummer.
-                                strMonth = CDbl(Mid(strNummerSomSjekkes, 1, 2)) - 40
+                                strDag = CDbl(Mid(strNummerSomSjekkes, 1, 2)) - 40
                                 ' The day is the first two digits minus 40. For example, 45 gives
                                 ' 5, which becomes the string "5" and is padded to "05".
-                                If strMonth.Length = 1 Then
-                                    strMonth = "0" & strMonth
+                                If strDag.Length = 1 Then
+                                    strDag = "0" & strDag
                                 End If
 
-                                strBeskrivelseString += strSpaceFraLine2 & "Personen er en " & strKjonn & ", og er født den " & strMonth & "." & Mid(strNummerSomSjekkes, 3, 2) & "." & SjekkSSN_Fodselsar(strNummerSomSjekkes) & "."
+                                strBeskrivelseString += strSpaceFraLine2 & "Personen er en " & strKjonn & ", og er født den " & strDag & "." & Mid(strNummerSomSjekkes, 3, 2) & "." & SjekkSSN_Fodselsar(strNummerSomSjekkes) & "."
                             ElseIf intNummerType = 3 Then
                                 '* FH-nummer (første 6 siffer i nummeret kan se ut som et bankkontonummer).
                                 '= For FH-nummer kan første siffer ikke være andre siffer enn 8 eller 9.
                                 If Not (CDbl(Mid(strNummerSomSjekkes, 1, 1)) = 8) And Not (CDbl(Mid(strNummerSomSjekkes, 1, 1)) = 9) Then
-                                    strUgyldig = True
+                                    bUgyldig = True
                                 End If
 
                             ElseIf intNummerType = 4 Then
                                 '* H-nummer (første 6 siffer i nummeret kan se ut som en fødselsdato).
                                 '= For H-nummer må årstallet være gyldig, måneden må være "vanlig".
                                 If intFodselsAar = 0 Then
-                                    strUgyldig = True
+                                    bUgyldig = True
                                 End If
 
                                 '= Siffer 3 og 4 er den "ugyldige" måneden. Vi trekker fra 40 for å finne riktig månednr.
-                                strMonth2 = CDbl(Mid(strNummerSomSjekkes, 3, 2)) - 40
+                                strMaaned = CDbl(Mid(strNummerSomSjekkes, 3, 2)) - 40
                                 ' The month is digits 3 and 4 minus 40. For example, 43 gives 3,
                                 ' padded to "03".
-                                If strMonth2.Length = 1 Then
-                                    strMonth2 = "0" & strMonth2
+                                If strMaaned.Length = 1 Then
+                                    strMaaned = "0" & strMaaned
                                 End If
 
-                                strBeskrivelseString += strSpaceFraLine2 & "Personen er en " & strKjonn & ", og er født den " & Mid(strNummerSomSjekkes, 1, 2) & "." & strMonth2 & "." & intFodselsAar & "."
+                                strBeskrivelseString += strSpaceFraLine2 & "Personen er en " & strKjonn & ", og er født den " & Mid(strNummerSomSjekkes, 1, 2) & "." & strMaaned & "." & intFodselsAar & "."
                             End If
 
                             '= Skriv ut eventuell feil med nummeret til txtSjekkResultat!
-                            If strUgyldig = True Then
+                            If bUgyldig = True Then
                                 ' Replaces rather than appends, so an invalid number shows no
                                 ' birth-date line.
                                 strBeskrivelseString = strNummerSomSjekkes & " er ikke et gyldig gyldig " & strNummerType & "." & vbCrLf
@@ -239,10 +239,10 @@ Public Class frmMain
                             Else
                                 txtSjekkResultat.Text = FormaterIBAN(strNummerSomSjekkes) & " er et gyldig IBAN nummer." & vbCrLf & strSpaceFraLine2 & "Tilhører en bankkonto i: " & SjekkIBAN_LandNavn(strNummerSomSjekkes, False) & "."
 
-                                strBankKontoNummer = HentBankBranchCode(strNummerSomSjekkes)
+                                strBankBranchCode = HentBankBranchCode(strNummerSomSjekkes)
                                 ' HentBankBranchCode may return Nothing. The bank-code line is
                                 ' written only when it does not.
-                                If Not IsNothing(strBankKontoNummer) Then
+                                If Not IsNothing(strBankBranchCode) Then
                                     txtSjekkResultat.Text += vbCrLf & strSpaceFraLine2 & "Bank- og bankfilialkode er: " & HentBankBranchCode(strNummerSomSjekkes) & "."
                                 End If
                             End If
@@ -434,24 +434,24 @@ Public Class frmMain
 
                 ElseIf rbOrganisasjonsnummer.Checked Then
                     'Beregn et norsk organisasjonsnummer
-                    Dim strOrgNrFirst2 As String
-                    Dim strOrgNrLast6 As String
-                    Dim strTempResult As String
+                    Dim strOrgNrFirstDigit As String
+                    Dim strOrgNrMiddle7 As String
+                    Dim strKontrollsiffer As String
                     Dim strOrgNummer As String
 
-                    strOrgNrFirst2 = New Random(CDbl(Now.Millisecond.ToString) * Rnd()).Next(8, 10)
-                    strOrgNrLast6 = New Random(CDbl(Now.Millisecond.ToString) * Rnd()).Next(1000000, 9999999)
-                    strTempResult = SjekkOrgNR_BeregneKontrollsiffer(strOrgNrFirst2 & strOrgNrLast6)
+                    strOrgNrFirstDigit = New Random(CDbl(Now.Millisecond.ToString) * Rnd()).Next(8, 10)
+                    strOrgNrMiddle7 = New Random(CDbl(Now.Millisecond.ToString) * Rnd()).Next(1000000, 9999999)
+                    strKontrollsiffer = SjekkOrgNR_BeregneKontrollsiffer(strOrgNrFirstDigit & strOrgNrMiddle7)
                     ' A control string of any length other than one is thrown away and the seven
                     ' digits are redrawn. The first digit is kept.
-                    If strTempResult.Length <> 1 Then
+                    If strKontrollsiffer.Length <> 1 Then
                         Do
-                            strOrgNrLast6 = New Random(CDbl(Now.Millisecond.ToString) * Rnd()).Next(1000000, 9999999)
-                            strTempResult = SjekkOrgNR_BeregneKontrollsiffer(strOrgNrFirst2 & strOrgNrLast6)
-                        Loop While strTempResult.Length <> 1
+                            strOrgNrMiddle7 = New Random(CDbl(Now.Millisecond.ToString) * Rnd()).Next(1000000, 9999999)
+                            strKontrollsiffer = SjekkOrgNR_BeregneKontrollsiffer(strOrgNrFirstDigit & strOrgNrMiddle7)
+                        Loop While strKontrollsiffer.Length <> 1
                     End If
 
-                    strOrgNummer = strOrgNrFirst2 & strOrgNrLast6 & strTempResult
+                    strOrgNummer = strOrgNrFirstDigit & strOrgNrMiddle7 & strKontrollsiffer
 
                     txtResult1.Text += strOrgNummer
                     If intI < intAntallBeregne Then
@@ -482,19 +482,19 @@ Public Class frmMain
     Private Function BankKontoNummer(randomBankNummerPrefix As String, intMinNummer As Integer, intMaxNummer As Integer)
         ' Lage et bankkontonummer for et oppgitt bankkodenummer
 
-        Dim strBankKontoNummer, strBankKontoNummer_controlisoum As String
+        Dim strBankKontoNummer, strBankKontoNummer_control As String
         strBankKontoNummer = New Random(CDbl(Now.Millisecond.ToString) * Rnd()).Next(intMinNummer, intMaxNummer)
         strBankKontoNummer = randomBankNummerPrefix & strBankKontoNummer
-        strBankKontoNummer_controlisoum = SjekkNorskBankkontoNr_BeregneKontrollsiffer(strBankKontoNummer)
-        If strBankKontoNummer_controlisoum.Length > 1 Then
+        strBankKontoNummer_control = SjekkNorskBankkontoNr_BeregneKontrollsiffer(strBankKontoNummer)
+        If strBankKontoNummer_control.Length > 1 Then
             Do
                 strBankKontoNummer = New Random(CDbl(Now.Millisecond.ToString) * Rnd()).Next(intMinNummer, intMaxNummer)
                 strBankKontoNummer = randomBankNummerPrefix & strBankKontoNummer
-                strBankKontoNummer_controlisoum = SjekkNorskBankkontoNr_BeregneKontrollsiffer(strBankKontoNummer)
-            Loop While strBankKontoNummer_controlisoum.Length <> 1
+                strBankKontoNummer_control = SjekkNorskBankkontoNr_BeregneKontrollsiffer(strBankKontoNummer)
+            Loop While strBankKontoNummer_control.Length <> 1
         End If
 
-        BankKontoNummer = strBankKontoNummer & strBankKontoNummer_controlisoum
+        BankKontoNummer = strBankKontoNummer & strBankKontoNummer_control
 
     End Function
 
@@ -602,8 +602,8 @@ Public Class frmMain
     ''' txtResult1 or txtResult2.
     ''' </summary>
     Private Sub SelectLineAndCopyToClipboard(TextBox)
-        Dim intChar As Integer
-        Dim intlength As Integer
+        Dim intLine As Integer
+        Dim intLength As Integer
         Dim strSelectedText As String
 
         ' Guards the Lines index below when the box is empty.
@@ -611,13 +611,13 @@ Public Class frmMain
 
         'Tilordne verdier for selection line
         ' Line breaks before the caret give the line index; Mono's GetLineFromCharIndex counts from 1.
-        intChar = UBound(Split(Mid(TextBox.Text, 1, TextBox.SelectionStart), vbLf))
+        intLine = UBound(Split(Mid(TextBox.Text, 1, TextBox.SelectionStart), vbLf))
         ' Length of the line holding the caret, which the click has just placed.
-        intlength = TextBox.Lines(intChar).Length
+        intLength = TextBox.Lines(intLine).Length
 
         'Velge hele raden og kopiere til clipboard.
         TextBox.SelectionStart = TextBox.GetFirstCharIndexOfCurrentLine
-        TextBox.SelectionLength = intlength
+        TextBox.SelectionLength = intLength
         strSelectedText = TextBox.SelectedText.ToString
         ' An empty line copies nothing and leaves the clipboard unchanged.
         If strSelectedText.Length = 0 Then

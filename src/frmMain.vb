@@ -25,8 +25,8 @@ Public Class frmMain
 
         rbOrganisasjonsnummer.Checked = True
         txtAntall.Text = intAntallBeregne
-        cboKjonn.SelectedIndex = 0
-        cboFodselsnummer.SelectedIndex = 0
+        cboKjonn.SelectedIndex = SSN_Kjonn.Begge
+        cboFodselsnummer.SelectedIndex = SSN_Type.Vanlig
         panelFodselsnummer.Enabled = False
         ' The default birth range runs from 1950 to today. Both pickers accept only dates from
         ' 1855 through 2039.
@@ -132,7 +132,7 @@ Public Class frmMain
                             strNummerType = ""
                             ' Codes 1 to 4 name the same kinds, in the same order, as
                             ' cboFodselsnummer's items at index 0 to 3.
-                            Select Case SjekkSSN_TypeNummer(strNummerSomSjekkes)
+                            Select Case intNummerType
                                 Case 1
                                     strNummerType = "fødselsnumer"
                                 Case 2
@@ -179,7 +179,7 @@ Public Class frmMain
                                     strDag = "0" & strDag
                                 End If
 
-                                strBeskrivelseString += strSpaceFraLine2 & "Personen er en " & strKjonn & ", og er født den " & strDag & "." & Mid(strNummerSomSjekkes, 3, 2) & "." & SjekkSSN_Fodselsar(strNummerSomSjekkes) & "."
+                                strBeskrivelseString += strSpaceFraLine2 & "Personen er en " & strKjonn & ", og er født den " & strDag & "." & Mid(strNummerSomSjekkes, 3, 2) & "." & intFodselsAar & "."
                             ElseIf intNummerType = 3 Then
                                 '* FH-nummer (første 6 siffer i nummeret kan se ut som et bankkontonummer).
                                 '= For FH-nummer kan første siffer ikke være andre siffer enn 8 eller 9.
@@ -243,7 +243,7 @@ Public Class frmMain
                                 ' HentBankBranchCode may return Nothing. The bank-code line is
                                 ' written only when it does not.
                                 If Not IsNothing(strBankBranchCode) Then
-                                    txtSjekkResultat.Text += vbCrLf & strSpaceFraLine2 & "Bank- og bankfilialkode er: " & HentBankBranchCode(strNummerSomSjekkes) & "."
+                                    txtSjekkResultat.Text += vbCrLf & strSpaceFraLine2 & "Bank- og bankfilialkode er: " & strBankBranchCode & "."
                                 End If
                             End If
                         End If
@@ -361,7 +361,7 @@ Public Class frmMain
             For intI As Integer = 1 To intAntallBeregne
                 If rbFodselsnummer.Checked Then
                     'Beregne fødselsnummer
-                    If cboFodselsnummer.SelectedIndex = 2 Then
+                    If cboFodselsnummer.SelectedIndex = SSN_Type.FHNummer Then
                         'Lage FH-nummer (selectedindex = 2)
                         Dim strFH_nummer As String
                         Dim strFH_control As String
@@ -370,11 +370,11 @@ Public Class frmMain
                         ' and Rnd 0.25 give seed 125. Numbers within one batch can therefore
                         ' repeat. Next excludes its upper bound, so the base runs from 800000000
                         ' to 999999998: nine digits starting with 8 or 9.
-                        strFH_nummer = New Random(CDbl(Now.Millisecond.ToString) * Rnd()).Next(800000000, 999999999)
+                        strFH_nummer = New Random(Now.Millisecond * Rnd()).Next(800000000, 999999999)
                         strFH_control = SjekkSSN_BeregneKontrollsiffer(strFH_nummer)
                         If strFH_control.Length <> 2 Then
                             Do
-                                strFH_nummer = New Random(CDbl(Now.Millisecond.ToString) * Rnd()).Next(800000000, 999999999)
+                                strFH_nummer = New Random(Now.Millisecond * Rnd()).Next(800000000, 999999999)
                                 strFH_control = SjekkSSN_BeregneKontrollsiffer(strFH_nummer)
                             Loop While strFH_control.Length <> 2
                         End If
@@ -396,31 +396,29 @@ Public Class frmMain
 
                 ElseIf rbBankkontonummer.Checked Then
                     'Beregne bankkontonummer
-                    Dim strBankKontoNummer As String
-                    Dim strBankKontoNummer_firstnumber As String = ""
+                    Dim strBankKontoNummer As String = ""
                     Dim intRandomBankNummer As Integer
 
                     If txtBankNummer.Text.Length = 0 Then
                         ' With no prefix typed, the first digit is 1 to 8, because the upper bound
                         ' 9 is exclusive.
-                        intRandomBankNummer = New Random(CDbl(Now.Millisecond.ToString) * Rnd()).Next(1, 9)
-                        strBankKontoNummer_firstnumber = BankKontoNummer(intRandomBankNummer, 100000000, 999999999)
+                        intRandomBankNummer = New Random(Now.Millisecond * Rnd()).Next(1, 9)
+                        strBankKontoNummer = BankKontoNummer(intRandomBankNummer, 100000000, 999999999)
                     Else
                         ' Prefix digits plus random digits always total ten: 1+9, 2+8, 3+7 or 4+6.
                         ' The control digit then makes eleven. txtBankNummer's MaxLength of 4
                         ' keeps longer prefixes out.
                         If txtBankNummer.Text.Length = 1 Then
-                            strBankKontoNummer_firstnumber = BankKontoNummer(txtBankNummer.Text, 100000000, 999999999)
+                            strBankKontoNummer = BankKontoNummer(txtBankNummer.Text, 100000000, 999999999)
                         ElseIf txtBankNummer.Text.Length = 2 Then
-                            strBankKontoNummer_firstnumber = BankKontoNummer(txtBankNummer.Text, 10000000, 99999999)
+                            strBankKontoNummer = BankKontoNummer(txtBankNummer.Text, 10000000, 99999999)
                         ElseIf txtBankNummer.Text.Length = 3 Then
-                            strBankKontoNummer_firstnumber = BankKontoNummer(txtBankNummer.Text, 1000000, 9999999)
+                            strBankKontoNummer = BankKontoNummer(txtBankNummer.Text, 1000000, 9999999)
                         ElseIf txtBankNummer.Text.Length = 4 Then
-                            strBankKontoNummer_firstnumber = BankKontoNummer(txtBankNummer.Text, 100000, 999999)
+                            strBankKontoNummer = BankKontoNummer(txtBankNummer.Text, 100000, 999999)
                         End If
                     End If
 
-                    strBankKontoNummer = strBankKontoNummer_firstnumber
                     txtResult1.Text += strBankKontoNummer
                     If intI < intAntallBeregne Then
                         txtResult1.Text += vbCrLf
@@ -439,14 +437,14 @@ Public Class frmMain
                     Dim strKontrollsiffer As String
                     Dim strOrgNummer As String
 
-                    strOrgNrFirstDigit = New Random(CDbl(Now.Millisecond.ToString) * Rnd()).Next(8, 10)
-                    strOrgNrMiddle7 = New Random(CDbl(Now.Millisecond.ToString) * Rnd()).Next(1000000, 9999999)
+                    strOrgNrFirstDigit = New Random(Now.Millisecond * Rnd()).Next(8, 10)
+                    strOrgNrMiddle7 = New Random(Now.Millisecond * Rnd()).Next(1000000, 9999999)
                     strKontrollsiffer = SjekkOrgNR_BeregneKontrollsiffer(strOrgNrFirstDigit & strOrgNrMiddle7)
                     ' A control string of any length other than one is thrown away and the seven
                     ' digits are redrawn. The first digit is kept.
                     If strKontrollsiffer.Length <> 1 Then
                         Do
-                            strOrgNrMiddle7 = New Random(CDbl(Now.Millisecond.ToString) * Rnd()).Next(1000000, 9999999)
+                            strOrgNrMiddle7 = New Random(Now.Millisecond * Rnd()).Next(1000000, 9999999)
                             strKontrollsiffer = SjekkOrgNR_BeregneKontrollsiffer(strOrgNrFirstDigit & strOrgNrMiddle7)
                         Loop While strKontrollsiffer.Length <> 1
                     End If
@@ -483,12 +481,12 @@ Public Class frmMain
         ' Lage et bankkontonummer for et oppgitt bankkodenummer
 
         Dim strBankKontoNummer, strBankKontoNummer_control As String
-        strBankKontoNummer = New Random(CDbl(Now.Millisecond.ToString) * Rnd()).Next(intMinNummer, intMaxNummer)
+        strBankKontoNummer = New Random(Now.Millisecond * Rnd()).Next(intMinNummer, intMaxNummer)
         strBankKontoNummer = randomBankNummerPrefix & strBankKontoNummer
         strBankKontoNummer_control = SjekkNorskBankkontoNr_BeregneKontrollsiffer(strBankKontoNummer)
         If strBankKontoNummer_control.Length > 1 Then
             Do
-                strBankKontoNummer = New Random(CDbl(Now.Millisecond.ToString) * Rnd()).Next(intMinNummer, intMaxNummer)
+                strBankKontoNummer = New Random(Now.Millisecond * Rnd()).Next(intMinNummer, intMaxNummer)
                 strBankKontoNummer = randomBankNummerPrefix & strBankKontoNummer
                 strBankKontoNummer_control = SjekkNorskBankkontoNr_BeregneKontrollsiffer(strBankKontoNummer)
             Loop While strBankKontoNummer_control.Length <> 1
@@ -500,7 +498,7 @@ Public Class frmMain
 
     Private Sub cboFodselsnummer_SelectedIndexChanged(sender As Object, e As System.EventArgs) Handles cboFodselsnummer.SelectedIndexChanged
         'FH-nummer bruker ikke kjønn eller fødselsdato.
-        If cboFodselsnummer.SelectedIndex = 2 Then
+        If cboFodselsnummer.SelectedIndex = SSN_Type.FHNummer Then
             panelFodselsnummer.Enabled = False
         Else
             panelFodselsnummer.Enabled = True
@@ -618,7 +616,7 @@ Public Class frmMain
         'Velge hele raden og kopiere til clipboard.
         TextBox.SelectionStart = TextBox.GetFirstCharIndexOfCurrentLine
         TextBox.SelectionLength = intLength
-        strSelectedText = TextBox.SelectedText.ToString
+        strSelectedText = TextBox.SelectedText
         ' An empty line copies nothing and leaves the clipboard unchanged.
         If strSelectedText.Length = 0 Then
             'Nothing

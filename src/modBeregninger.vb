@@ -318,7 +318,7 @@ Partial Module modBeregninger
         ElseIf iAar >= 1900 And iAar <= 1999 Then
             ' Next(1, 6) yields 1 to 5, so from 1940 four draws in five use 000–499 and the rest
             ' use 900–999. Before 1940 only 000–499 is used.
-            If iAar < 1940 Or New Random(CInt(DateTime.Now.Millisecond.ToString * Rnd())).Next(1, 6) < 5 Then
+            If iAar < 1940 Or New Random(CInt(DateTime.Now.Millisecond * Rnd())).Next(1, 6) < 5 Then
                 iMinIndividnummer = 0
                 iMaxIndividnummer = 499
             Else
@@ -625,7 +625,6 @@ Partial Module modBeregninger
     ''' <remarks></remarks>
     Public Function SjekkIBAN(ByVal strIBAN As String)
         Dim strChecker As String
-        Dim iLongNumber As Integer
         Dim strRensetIBAN As String
         Dim strLandOgKontrollsiffer As String
         Dim strBBAN As String
@@ -637,11 +636,9 @@ Partial Module modBeregninger
             Return (False)
         End If
 
-        iLongNumber = strRensetIBAN.Length
-
         'Deler inn den originale kontonummeret
         strLandOgKontrollsiffer = strRensetIBAN.Substring(0, 4)
-        strBBAN = strRensetIBAN.Substring(4, iLongNumber - 4)
+        strBBAN = strRensetIBAN.Substring(4)
         ' The first four characters, country code and check digits, move to the end. Letters then
         ' become two-digit numbers from A = 10 to Z = 35, so "NO" becomes "2324". Lower-casing
         ' makes upper- and lower-case input map alike.
